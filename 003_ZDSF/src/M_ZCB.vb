@@ -1,0 +1,38 @@
+Module M_ZCB
+    Public Function getSubKey(ByVal V As String) As String
+        On Error Resume Next
+        getSubKey = My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\ExcelFZJ_New").GetValue(V)
+    End Function
+    Public Sub DelSubKey(ByVal V As String)
+        '不要使用SetValue(V, "")改用删除key的值
+        Try
+            Dim KEY As Microsoft.Win32.RegistryKey
+            KEY = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\ExcelFZJ_New", True)
+            If KEY IsNot Nothing Then
+                KEY.DeleteValue(V)
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+    Public Sub addSubKey(ByVal V As String, ByVal V1 As String)
+        Dim KEY As Microsoft.Win32.RegistryKey
+        KEY = Microsoft.Win32.Registry.CurrentUser
+        Dim KEYX As Microsoft.Win32.RegistryKey
+        KEYX = KEY.CreateSubKey("SOFTWARE\ExcelFZJ_New")
+        KEYX.SetValue(V, V1)
+    End Sub
+    Public Sub DelTreeKey()
+        Dim KEY As Microsoft.Win32.RegistryKey
+        KEY = Microsoft.Win32.Registry.CurrentUser
+        KEY.DeleteSubKeyTree("SOFTWARE\ExcelFZJ_New")
+    End Sub
+    Public Sub DelTreeKey2()
+        Dim KEY As Microsoft.Win32.RegistryKey
+        KEY = Microsoft.Win32.Registry.CurrentUser
+    End Sub
+    Public Sub DelTreeKey_eGogo()
+        Dim KEY As Microsoft.Win32.RegistryKey
+        KEY = Microsoft.Win32.Registry.CurrentUser
+    End Sub
+
+End Module
