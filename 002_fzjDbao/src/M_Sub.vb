@@ -113,7 +113,7 @@ Module M_Sub
     Private IV() As Byte = {&H12, &H34, &H56, &H78, &H90, &HAB, &HCD, &HEF}
     Private Const EncryptionKey As String = "PLACEHOLDER_KEY"
     '篡改参照:  Encrypt、Decrypt
-    Function Encrypt(ByVal stringToEncrypt As String, ByVal IsLevel1 As Short, Optional ByVal keyStr As String = "") As String
+    Function Encrypt(ByVal stringToEncrypt As String, Optional ByVal IsLevel1 As Short = 0, Optional ByVal keyStr As String = "") As String
         '本程序加密,keyStr只取前8位
         Dim EndAdd As String
         Try
