@@ -72,11 +72,19 @@ Public Class ExmsgboxTests
     End Sub
 
     <Fact>
-    Public Sub E5_OkClosesTheWindow()
-        Dim f As FrmMsgbox = Start("t", "t", "0", "30")
-        f.CmdOK.PerformClick()
-        Pump(500, Function() f.IsDisposed)
-        Assert.True(f.IsDisposed)
+    Public Sub E5_BroughtToFrontOnCreation_OkClosesTheWindow()
+        Dim failure As Exception = Nothing
+        Dim handler As New Threading.ThreadExceptionEventHandler(Sub(sender, e) failure = e.Exception)
+        AddHandler Application.ThreadException, handler
+        Try
+            Dim f As FrmMsgbox = Start("t", "t", "0", "30")
+            f.CmdOK.PerformClick()
+            Pump(500, Function() f.IsDisposed)
+            Assert.True(f.IsDisposed)
+        Finally
+            RemoveHandler Application.ThreadException, handler
+        End Try
+        Assert.Null(failure)
     End Sub
 
 End Class
