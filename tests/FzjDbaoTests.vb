@@ -62,16 +62,18 @@ Public Class FzjDbaoTests
     Public Sub F3_ListedPCs_RowsOfThreeOrMoreAndNoHashAreStored()
         Dim pc As FrmPC = OpenPC()
         pc.RD1.Checked = True
-        pc.TextBox1.Text = "#hint M9999" & vbNewLine & "AB" & vbNewLine & "M0001" & vbNewLine & "M0002"
+        ' Rows end with CRLF, or with LF alone as Mono's TextBox ends a line typed with Enter.
+        pc.TextBox1.Text = "#hint M9999" & vbLf & "AB" & vbNewLine & "M0001" & vbLf & "M0002" & vbNewLine & "M0003"
         pc.CmdOK.PerformClick()
         Dim saved As String = fzjDbao.M_Zcb.getSubKey("YourSpeJQM")
         Assert.Equal(saved, YourSpecialPC_Fri)
-        Assert.Contains("M0001/", saved)
-        Assert.Contains("M0002/", saved)
+        For Each code As String In {"M0001/", "M0002/", "M0003/"}
+            Assert.Contains(code, saved)
+        Next
         Assert.DoesNotContain("AB", saved)
         Assert.DoesNotContain("M9999", saved)
         Assert.Equal(BorderStyle.FixedSingle, MyForms.Forms.FrmMain.PicPC.BorderStyle)
-        Assert.True(NoticeShown("2个机器码已指定。"))
+        Assert.True(NoticeShown("3个机器码已指定。"))
         Assert.Contains("M0001", OpenPC().TextBox1.Text)
     End Sub
 

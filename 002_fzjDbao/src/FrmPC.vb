@@ -14,7 +14,8 @@ Public Class FrmPC
             End If
 
             If RD1.Checked Then
-                Dim s() As String = TextBox1.Text.Split(CChar(vbNewLine))
+                ' Mono's TextBox ends a line typed with Enter with LF alone: make each row end with CRLF.
+                Dim s() As String = TextBox1.Text.Replace(vbNewLine, vbLf).Replace(vbLf, vbNewLine).Split(CChar(vbNewLine))
                 Dim X As Int16 = 0
                 Dim ss As String = ""
                 For Each row As String In s
