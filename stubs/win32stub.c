@@ -2,7 +2,8 @@
  * Mono maps those names to this library with <dllmap> in each program's .config.
  * Only the members the code calls are here:
  *   user32:   SetForegroundWindow, BringWindowToTop, SetWindowPos - a window-manager stand-in, they succeed.
- *   shell32:  ShellExecuteA - hands lpFile to xdg-open; above 32 when it could be started, as on Windows.
+ *   shell32:  ShellExecuteA - hands lpFile to xdg-open, started in lpDirectory when one is given (NULL or "":
+ *             this process's folder); above 32 when it could be started, as on Windows.
  *   kernel32: GetVolumeInformationA - the 32-bit serial of the file system that holds "/". */
 #include <spawn.h>
 #include <stdint.h>
@@ -30,6 +31,8 @@ int ShellExecuteA(int hWnd, const char *lpOperation, const char *lpFile, const c
     /* The child starts xdg-open and leaves at once, so the opener is not left to this process. */
     child = fork();
     if (child == 0) {
+        if (lpDirectory != NULL && *lpDirectory != '\0' && chdir(lpDirectory) != 0)
+            _exit(1);
         setsid();
         _exit(posix_spawnp(&opener, "xdg-open", NULL, NULL, argv, environ) == 0 ? 0 : 1);
     }

@@ -66,6 +66,7 @@ Public Class ExmsgboxTests
         Process.Start("chmod", "+x " & browser).WaitForExit()
         Environment.SetEnvironmentVariable("BROWSER", browser)
         Dim f As FrmMsgbox = Start("t", "t", "0", "30", "http://127.0.0.1/opened")
+        ' No parameters or folder are handed on: the stand-in, as the shell, starts nothing in a folder that isn't there.
         ClickOn(f.lblURL)
         Pump(5000, Function() New FileInfo(opened).Length > 0)
         Assert.Equal("http://127.0.0.1/opened", File.ReadAllText(opened).Trim())

@@ -43,7 +43,8 @@ Public Class FrmMsgbox
         End If
         lblInfo.Text = A(0)
         Me.Text = A(1)
-        ' The icon argument must be 0 to 2, indexing ImageList1's three images.
+        ' The icon argument must be 0 to 2, indexing ImageList1's three images; any other keeps icon 0.
+        If Not IsNumeric(A(2)) OrElse CDbl(A(2)) < 0 OrElse CDbl(A(2)) > 2 Then A(2) = 0
         PicIcon.Image = ImageList1.Images.Item(CInt(A(2)))
         DJS = A(3)
         lblURL.Text = A(4)
@@ -57,7 +58,7 @@ Public Class FrmMsgbox
 
     Private Sub lblURL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblURL.Click
         Dim h As Integer = Me.Handle
-        ShellExecute(h, "open", lblURL.Text, 0, 0, 1)
+        ShellExecute(h, "open", lblURL.Text, "", "", 1)
     End Sub
 
 End Class
