@@ -67,14 +67,10 @@ Public Class FzjDbaoTests
         pc.CmdOK.PerformClick()
         Dim saved As String = fzjDbao.M_Zcb.getSubKey("YourSpeJQM")
         Assert.Equal(saved, YourSpecialPC_Fri)
-        For Each code As String In {"M0001/", "M0002/", "M0003/"}
-            Assert.Contains(code, saved)
-        Next
-        Assert.DoesNotContain("AB", saved)
-        Assert.DoesNotContain("M9999", saved)
+        Assert.Equal("M0001/M0002/M0003/", saved)
         Assert.Equal(BorderStyle.FixedSingle, MyForms.Forms.FrmMain.PicPC.BorderStyle)
         Assert.True(NoticeShown("3个机器码已指定。"))
-        Assert.Contains("M0001", OpenPC().TextBox1.Text)
+        Assert.Equal(YourJQM_Fri & vbNewLine & "M0001" & vbNewLine & "M0002" & vbNewLine & "M0003" & vbNewLine, OpenPC().TextBox1.Text)
     End Sub
 
     <Fact>

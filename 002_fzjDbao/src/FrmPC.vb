@@ -14,8 +14,8 @@ Public Class FrmPC
             End If
 
             If RD1.Checked Then
-                ' Mono's TextBox ends a line typed with Enter with LF alone: make each row end with CRLF.
-                Dim s() As String = TextBox1.Text.Replace(vbNewLine, vbLf).Replace(vbLf, vbNewLine).Split(CChar(vbNewLine))
+                ' Rows end with CRLF, or with LF alone as Mono's TextBox ends a line typed with Enter.
+                Dim s() As String = TextBox1.Text.Replace(vbNewLine, vbLf).Split(CChar(vbLf))
                 Dim X As Int16 = 0
                 Dim ss As String = ""
                 For Each row As String In s
@@ -28,7 +28,7 @@ Public Class FrmPC
                     End If
                 End If
                 Next
-            If X < 1 Then
+            If X < 1 OrElse X > 10 Then
                 MsgBox("请输入指定电脑的机器码，限10个以内，回车分隔。", MsgBoxStyle.Exclamation)
                 Exit Sub
             Else

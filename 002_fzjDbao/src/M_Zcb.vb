@@ -21,7 +21,9 @@ Module M_Zcb
 
     Public Function getSubKey(ByVal V As String) As String
         On Error Resume Next
-        getSubKey = My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\ExcelFZJ_New").GetValue(V)
+        Dim RegKeys As RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\ExcelFZJ_New")
+        getSubKey = RegKeys.GetValue(V)
+        RegKeys.Close()
 
     End Function
 
@@ -33,6 +35,8 @@ Module M_Zcb
                 RegKeys.DeleteValue(V)
             End If
         Catch rEx As Exception
+        Finally
+            If RegKeys IsNot Nothing Then RegKeys.Close()
         End Try
     End Sub
 
@@ -41,6 +45,7 @@ Module M_Zcb
         RegKeys = Registry.CurrentUser
         Dim SubKey As RegistryKey = RegKeys.CreateSubKey("SOFTWARE\ExcelFZJ_New")
         SubKey.SetValue(V, V1)
+        SubKey.Close()
     End Sub
 
 
