@@ -70,7 +70,15 @@ Public Class ZdsfTests
 
     <Fact>
     Public Sub Z3_SecondInstanceInTheSameDirectoryIsRefused()
-        Assert.True(ZDSF.SingleInstanceInSameDirectory.EnsureSingleInstanceInSameDirectory())
+        Dim first As Boolean
+        Dim t As New Threading.Thread(Sub() first = ZDSF.SingleInstanceInSameDirectory.EnsureSingleInstanceInSameDirectory())
+        t.Start()
+        t.Join()
+        Assert.True(first)
+        ' The first instance's mutex lives on after its thread ends and a garbage collection runs.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+        GC.Collect()
         Assert.False(ZDSF.SingleInstanceInSameDirectory.EnsureSingleInstanceInSameDirectory())
     End Sub
 

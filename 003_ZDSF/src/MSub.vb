@@ -59,10 +59,11 @@ Module MSub
         Return K
     End Function
     Public Function Jiebao(ByVal TobeJiefle As String, ByVal BeginPos As Long, ByVal fstLen As Long, ByVal outFile As String) As String
+        Dim BR As FileStream = Nothing
         Try
             '起点，取多长，解到哪
             If File.Exists(outFile) Then File.Delete(outFile) '若存在，先删除，再进行存储
-            Dim BR As New FileStream(TobeJiefle, FileMode.Open _
+            BR = New FileStream(TobeJiefle, FileMode.Open _
                                 ,FileAccess.Read, FileShare.Read)
             Dim fstLen_Left As Long = fstLen Mod ConstfsLen_Fri
             Dim i As Integer = 0
@@ -95,6 +96,8 @@ Module MSub
             Jiebao = "OK"
         Catch ex As Exception
             Jiebao = "Err:" & ex.Message
+        Finally
+            If BR IsNot Nothing Then BR.Close()
         End Try
     End Function
     Public Function Encrypt(ByVal stringToEncrypt As String, Optional ByVal keyStr As String = "", Optional ByVal ForZC As Boolean = False) As String

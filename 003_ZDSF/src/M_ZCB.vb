@@ -1,17 +1,21 @@
 Module M_ZCB
     Public Function getSubKey(ByVal V As String) As String
         On Error Resume Next
-        getSubKey = My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\ExcelFZJ_New").GetValue(V)
+        Dim KEY As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\ExcelFZJ_New")
+        getSubKey = KEY.GetValue(V)
+        KEY.Close()
     End Function
     Public Sub DelSubKey(ByVal V As String)
         '不要使用SetValue(V, "")改用删除key的值
+        Dim KEY As Microsoft.Win32.RegistryKey
         Try
-            Dim KEY As Microsoft.Win32.RegistryKey
             KEY = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\ExcelFZJ_New", True)
             If KEY IsNot Nothing Then
                 KEY.DeleteValue(V)
             End If
         Catch ex As Exception
+        Finally
+            If KEY IsNot Nothing Then KEY.Close()
         End Try
     End Sub
     Public Sub addSubKey(ByVal V As String, ByVal V1 As String)
@@ -20,6 +24,7 @@ Module M_ZCB
         Dim KEYX As Microsoft.Win32.RegistryKey
         KEYX = KEY.CreateSubKey("SOFTWARE\ExcelFZJ_New")
         KEYX.SetValue(V, V1)
+        KEYX.Close()
     End Sub
     Public Sub DelTreeKey()
         Dim KEY As Microsoft.Win32.RegistryKey

@@ -3,10 +3,11 @@ Imports System.Threading
 Public Class SingleInstanceInSameDirectory
     Private Shared ReadOnly _mutexName As String = _
            "Local\" + _
-           "{{Process-" + _
-            "{Process.GetCurrentProcess().Id}-" + _
-            "{Path.GetFullPath(Application.ExecutablePath)}" + _
+           "{Process-" + _
+            Path.GetFullPath(Application.ExecutablePath) + _
             "}"
+    ' Held while the program runs: a mutex the garbage collector takes is released with it.
+    Private Shared _mutex As Mutex
 
     Public Shared Function EnsureSingleInstanceInSameDirectory() As Boolean
         Dim result As Boolean
@@ -23,6 +24,7 @@ Public Class SingleInstanceInSameDirectory
             mutex.Close()
             result = False
         Else
+            _mutex = mutex
             result = True
         End If
 
