@@ -57,8 +57,7 @@ Public Class FrmMsgbox
     End Sub
 
     Private Sub lblURL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblURL.Click
-        Dim h As Integer = Me.Handle
-        ShellExecute(h, "open", lblURL.Text, "", "", 1)
+        ShellExecute(Me.Handle, "open", lblURL.Text, "", "", 1)
     End Sub
 
 End Class
