@@ -81,7 +81,7 @@ Public Class FrmZC
         Clipboard.SetData(DataFormats.Text, YourJQM_Fri)
         MsgBox("机器码已被复制到剪切板，请发送给封装机团队。" & vbLf & _
             "官网 www.packager.example QQ:10000000" & vbLf & _
-            YourJQM_Fri, 0 + 64)
+            YourJQM_Fri, MsgBoxStyle.Information)
     End Sub
 
     Private Sub PicLogin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PicLogin.Click
