@@ -144,8 +144,7 @@ Module MSub
         Dim ii As Integer = 0
         GetNumFromString = ""
         Dim mc As MatchCollection
-        Dim mstr As String = "\d+"
-        mc = Regex.Matches(S, mstr)
+        mc = Regex.Matches(S, "\d+")
         If mc.Count > 0 Then
             Dim mh As Match
             For Each mh In mc
