@@ -21,10 +21,10 @@ Module M_ZCB
     Public Sub addSubKey(ByVal V As String, ByVal V1 As String)
         Dim KEY As Microsoft.Win32.RegistryKey
         KEY = Microsoft.Win32.Registry.CurrentUser
-        Dim KEYX As Microsoft.Win32.RegistryKey
-        KEYX = KEY.CreateSubKey("SOFTWARE\ExcelFZJ_New")
-        KEYX.SetValue(V, V1)
-        KEYX.Close()
+        Dim SubKey As Microsoft.Win32.RegistryKey
+        SubKey = KEY.CreateSubKey("SOFTWARE\ExcelFZJ_New")
+        SubKey.SetValue(V, V1)
+        SubKey.Close()
     End Sub
     Public Sub DelTreeKey()
         Dim KEY As Microsoft.Win32.RegistryKey
