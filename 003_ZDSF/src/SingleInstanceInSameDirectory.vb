@@ -4,7 +4,7 @@ Public Class SingleInstanceInSameDirectory
     Private Shared ReadOnly _mutexName As String = _
            "Local\" + _
            "{Process-" + _
-            Path.GetFullPath(Application.ExecutablePath) + _
+            Path.GetFullPath(Application.ExecutablePath).Replace("\", "/") + _
             "}"
     ' Held while the program runs: a mutex the garbage collector takes is released with it.
     Private Shared _mutex As Mutex
